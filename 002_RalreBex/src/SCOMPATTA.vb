@@ -1,14 +1,15 @@
 Module SCOMPATTA
     ''' <summary>
     ''' Nothing is validated up front. Any reply shorter than 129 characters makes a Substring
-    ''' throw, and the empty Catch swallows it. Fields assigned before that point keep their new
-    ''' values, because the record is passed ByRef.
+    ''' throw, and the Catch sets ERRORE. Fields assigned before that point keep their new
+    ''' values, because the record is passed ByRef. A checksum that does not match sets ERRORE too.
     ''' </summary>
     Public Sub ScompattaVersione(ByRef _VERSIONE As VERSIONE, _cmdRicevuto As String, ID As Integer, _isTTY As Boolean)
         Try
             ' A missing or empty reply leaves the record completely untouched.
             If _cmdRicevuto Is Nothing Then Exit Sub
             If _cmdRicevuto = String.Empty Then Exit Sub
+            _VERSIONE.ERRORE = False
             ' The first four characters are skipped. Offsets are fixed, and gaps at 27, 34-37,
             ' 50-89, 94-97 and 117-121 are never read, so moving any field shifts nothing else.
             _VERSIONE.NumeroDiSerie = TogliZeri(_cmdRicevuto.Substring(4, 10))
@@ -103,8 +104,9 @@ Module SCOMPATTA
             ' The stored checksum comes from fixed offset 127, but CheckSum covers all but the
             ' last two characters. The two describe the same span only when the reply is exactly
             ' 129 characters long.
-            If Not _VERSIONE.CHECKSUM = CheckSum(_cmdRicevuto, _cmdRicevuto.Length - 2) Then Exit Sub
+            If Not _VERSIONE.CHECKSUM = CheckSum(_cmdRicevuto, _cmdRicevuto.Length - 2) Then _VERSIONE.ERRORE = True : Exit Sub
         Catch ex As Exception
+            If _VERSIONE IsNot Nothing Then _VERSIONE.ERRORE = True
         End Try
     End Sub
 

@@ -35,6 +35,11 @@ Public Class ScompattaVersioneTests
         Assert.True(record.SUPPORT_PROGRAM_NAME)
         Assert.Equal("M0042", record.MICRO_ID)
         Assert.Equal(reply.Substring(127), record.CHECKSUM)
+        Assert.False(record.ERRORE)
+
+        ' One character changed on the line: the checksum no longer matches and the record is flagged.
+        ScompattaVersione(record, reply.Replace("RB100", "RB101"), 1, False)
+        Assert.True(record.ERRORE)
     End Sub
 
     <Fact>
