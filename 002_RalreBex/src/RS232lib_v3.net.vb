@@ -109,13 +109,13 @@ Public Class VERSIONE
         End Set
     End Property
 
-    Private _TIPODIGASropertyValue As String
+    Private _TIPODIGAS As String
     Public Property TIPODIGAS As String
         Get
-            Return _TIPODIGASropertyValue
+            Return _TIPODIGAS
         End Get
         Set
-            _TIPODIGASropertyValue = Value
+            _TIPODIGAS = Value
         End Set
     End Property
 
